@@ -336,6 +336,7 @@ Public Class Form_Zatowarowanie
         ' The document date is kept apart from Dok_DataOpe, so the stock-date check box can switch
         ' back to it.
         Dok_DataOpe1 = _tablica_dok.Rows(0)("TrN_DataOpe")
+        If JK_Panel1.JK_Panel_CheckBox.Checked Then Dok_DataOpe = Now.Date Else Dok_DataOpe = Dok_DataOpe1
 
         Me.Text = "Zatowarowanie dla klienta " & Dok_Kontrahent & "   [ver." & My.Application.Info.Version.ToString & "]"
 

@@ -46,6 +46,16 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>
+        Friend ReadOnly Property Czerwony() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Czerwony", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
         Friend ReadOnly Property GORA() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("GORA", resourceCulture)
@@ -59,6 +69,16 @@ Namespace My.Resources
         Friend ReadOnly Property Grad_niebieski_Jasny3() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("Grad_niebieski_Jasny3", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized resource of type System.Drawing.Bitmap.
+        '''</summary>
+        Friend ReadOnly Property Grad_niebieski_Jasny31() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("Grad_niebieski_Jasny31", resourceCulture)
                 Return CType(obj,System.Drawing.Bitmap)
             End Get
         End Property
