@@ -95,8 +95,10 @@ Public Class Form_Cennik
                     Policz_Ilosci()
                     Koloruj_Cele(Form_Zatowarowanie.TableLayoutPanel1.Controls(0))
 
-                    ' DialogResult is set before Dispose so the caller sees OK.
+                    ' DialogResult is set before Dispose so the caller sees OK. Closing first ends the
+                    ' modal loop, which gives the caller its window back (Mono does not on Dispose alone).
                     Me.DialogResult = DialogResult.OK
+                    Me.Close()
                     Me.Dispose()
                 Else
                     JK_Komunikat(JK_Funkcje_Graficzne._Tlo.Information, JK_Funkcje_Graficzne._Ikona.Uwaga, "Uwaga", "Najpierw zaznacz wybrany indeks.", "", , , , True)
@@ -174,6 +176,7 @@ Public Class Form_Cennik
     End Sub
 
     Private Sub Button_Anuluj_Click(sender As Object, e As EventArgs) Handles Button_Anuluj.Click
+        Me.Close()
         Me.Dispose()
     End Sub
 

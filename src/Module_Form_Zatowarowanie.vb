@@ -188,7 +188,8 @@ Public Module Module_Form_Zatowarowanie
 
     ''' <summary>A copy of the row with its values, to be inserted into the same grid.</summary>
     Public Function CloneDataGridViewRowWithValues(_Row As DataGridViewRow, _Grid As DataGridView) As DataGridViewRow
-        Dim _Kopia As DataGridViewRow = _Row.Clone
+        Dim _Kopia As New DataGridViewRow
+        _Kopia.CreateCells(_Grid)
         For i As Integer = 0 To _Row.Cells.Count - 1
             _Kopia.Cells(i).Value = _Row.Cells(i).Value
         Next

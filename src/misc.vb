@@ -35,11 +35,11 @@ Public Class NumericUpDownCell : Inherits DataGridViewTextBoxCell
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
         ' Set the value of the editing control to the current cell value.
         MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
-        ' EditType makes the grid create a NumericUpDownEditingControl, so this cast holds for
-        ' cells of this type.
-        Dim ctl As NumericUpDownEditingControl = DirectCast(DataGridView.EditingControl, NumericUpDownEditingControl)
+        ' EditType asks the grid for a NumericUpDownEditingControl; Mono's grid hands a text box
+        ' instead, and the value is then edited as text.
+        Dim ctl As NumericUpDownEditingControl = TryCast(DataGridView.EditingControl, NumericUpDownEditingControl)
         ' The box is loaded from the stored cell value, not from initialFormattedValue.
-        ctl.Value = CDec(Me.Value)
+        If ctl IsNot Nothing Then ctl.Value = CDec(Me.Value)
     End Sub
 
     Public Overrides ReadOnly Property EditType() As Type

@@ -7,7 +7,7 @@ Public Class JK_Panel
 
     Public Shared ReadOnly Kolor_Zaznaczonej_Kolumny As Color = Color.FromArgb(255, 192, 128)
 
-    Public WithEvents DataGridView As New System.Windows.Forms.DataGridView With {
+    Public WithEvents DataGridView As System.Windows.Forms.DataGridView = New JK_DataGridView With {
         .Dock = DockStyle.Fill, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .MultiSelect = False,
         .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .EnableHeadersVisualStyles = False,
         .RowHeadersWidth = 24, .BackgroundColor = Color.White}
@@ -20,7 +20,7 @@ Public Class JK_Panel
 
     Private ReadOnly Tytul As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft, .Font = New Font(SystemFonts.DefaultFont, FontStyle.Bold)}
     Private ReadOnly Pasek As New Panel With {.Dock = DockStyle.Top, .Height = 24}
-    Private ReadOnly Przyciski As New FlowLayoutPanel With {.Dock = DockStyle.Right, .Width = 42, .FlowDirection = FlowDirection.TopDown}
+    Private ReadOnly Przyciski As New FlowLayoutPanel With {.Dock = DockStyle.Right, .Width = 46, .FlowDirection = FlowDirection.TopDown, .AutoScroll = True}
     Private _Wysokosc As Integer = 150
 
     Public Sub New()
@@ -28,7 +28,7 @@ Public Class JK_Panel
         Pasek.Controls.Add(JK_Panel_Button_Zwin_Rozwin)
         Dim _Przyciski As New List(Of Button)
         For i As Integer = 1 To 6
-            Dim _Przycisk As New Button With {.Size = New Size(34, 34), .ImageAlign = ContentAlignment.MiddleCenter}
+            Dim _Przycisk As New Button With {.Size = New Size(28, 28), .ImageAlign = ContentAlignment.MiddleCenter}
             AddHandler _Przycisk.Click, Sub(s, e) Przekaz("JK_Panel_Button_Klik", s, e)
             _Przyciski.Add(_Przycisk)
             Przyciski.Controls.Add(_Przycisk)
@@ -152,4 +152,33 @@ Public Class JK_Panel
         Next
     End Sub
 
+End Class
+
+''' <summary>
+''' The panel's grid. Its rows are enumerated by index, as on .NET, so that a loop over them may insert
+''' rows (Mono's own enumerator throws then).
+''' </summary>
+Friend Class JK_DataGridView
+    Inherits System.Windows.Forms.DataGridView
+
+    Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+        Return New Wiersze(Me)
+    End Function
+
+    Private Class Wiersze
+        Inherits DataGridViewRowCollection
+        Implements IEnumerable
+
+        Public Sub New(_Grid As System.Windows.Forms.DataGridView)
+            MyBase.New(_Grid)
+        End Sub
+
+        Private Iterator Function Po_Indeksie() As IEnumerator Implements IEnumerable.GetEnumerator
+            Dim i As Integer = 0
+            While i < Count
+                Yield Me(i)
+                i += 1
+            End While
+        End Function
+    End Class
 End Class

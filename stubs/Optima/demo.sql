@@ -17,16 +17,17 @@ INSERT INTO cdn.Rabaty (Rab_TwrId, Rab_PodmiotId, Rab_Cena) VALUES (1, 1, 9.5);
 INSERT INTO cdn.DefAtrybuty (DeA_DeAId, DeA_Kod, DeA_Nazwa) VALUES (1, 'ZAMMIENNIK_ZA', 'Zamiennik za indeks'), (2, 'INDEKS_ZLOZONY', 'Indeks towaru złożonego'), (3, 'DOK_ROZBITY', 'Dokument rozbity nakładką');
 INSERT INTO cdn.TraNag (TrN_TrNId, TrN_NumerPelny, TrN_Rodzaj, TrN_TypDokumentu, TrN_Bufor, TrN_DataWys, TrN_DataOpe, TrN_PodID, TrN_PodNazwa1, TrN_PodMiasto, TrN_MagZrdId, TrN_RazemNettoWal, TrN_RazemBruttoWal) VALUES
   (1, 'RO/1/2026', 308000, 308, 1, '2026-12-01', '2026-12-01', 1, 'Jan Nowak', 'Kraków', 1, 162, 199.26),
-  (2, 'FS/1/2026', 302000, 302, 1, '2026-12-02', '2026-12-02', 2, 'Anna Kowalska', 'Warszawa', 1, 32, 39.36),
+  (2, 'FS/1/2026', 302000, 302, 1, '2026-12-02', '2026-12-02', 2, 'Anna Kowalska', 'Warszawa', 1, 82, 100.86),
   (3, 'WZ/1/2026', 306000, 306, 1, '2026-12-03', '2026-12-03', 1, 'Jan Nowak', 'Kraków', 1, 74, 91.02),
   (4, 'ZD/1/2026', 309000, 309, 1, '2026-12-04', '2026-12-04', 2, 'Anna Kowalska', 'Warszawa', 2, 30, 36.90),
   (5, 'FS/2/2026', 302000, 302, 0, '2026-11-20', '2026-11-20', 1, 'Jan Nowak', 'Kraków', 1, 12, 14.76),
-  (6, 'WZ/2/2026', 306000, 306, 1, '2026-12-05', '2026-12-05', 2, 'Anna Kowalska', 'Warszawa', 1, 24, 29.52);
+  (6, 'WZ/2/2026', 306000, 306, 1, '2026-12-05', '2026-12-05', 2, 'Anna Kowalska', 'Warszawa', 1, 24, 29.52),
+  (7, 'RO/2/2026', 308000, 308, 1, '2026-12-06', '2026-12-06', 2, 'Anna Kowalska', 'Warszawa', 1, 200, 246);
 INSERT INTO cdn.TraElem (TrE_TrEId, TrE_TrNId, TrE_Lp, TrE_TwrId, TrE_Ilosc, TrE_Cena, TrE_Rabat) VALUES
   (1, 1, 1, 1, 5, 12, 0), (2, 1, 2, 4, 2, 50, 10), (3, 1, 3, 5, 3, 4, 0),
   (4, 2, 1, 1, 1, 12, 0), (5, 2, 2, 6, 2, 10, 0),
   (6, 3, 1, 4, 1, 50, 0), (7, 3, 2, 1, 2, 12, 0),
-  (8, 4, 1, 7, 10, 3, 0), (9, 5, 1, 1, 1, 12, 0), (10, 6, 1, 1, 2, 12, 0);
+  (8, 4, 1, 7, 10, 3, 0), (9, 5, 1, 1, 1, 12, 0), (10, 6, 1, 1, 2, 12, 0), (11, 2, 3, 4, 1, 50, 0), (12, 7, 1, 4, 4, 50, 0);
 INSERT INTO cdn.TraElemAtr (TrA_TrEId, TrA_DeAId, TrA_Wartosc) VALUES (7, 2, 'ZE-001');
 INSERT INTO cdn.DokAtrybuty (DAt_TrNId, DAt_DeAId, DAt_Kod, DAt_WartoscTxt) VALUES (3, 3, 'DOK_ROZBITY', 'TAK');
 -- Identities continue after the ids given above.
