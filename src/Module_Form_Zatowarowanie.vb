@@ -151,6 +151,8 @@ Public Module Module_Form_Zatowarowanie
         For Each _Wiersz As DataRow In _Tabela.Rows
             _Panel.DataGridView.Rows.Add(False, _Wiersz(0), _Wiersz(1), _Wiersz(2), _Wiersz(3))
         Next
+        ' No row is chosen yet: choosing one enables the button (JK_Panel_DataGridView_RowEnter).
+        _Panel.DataGridView.ClearSelection()
     End Sub
 
     ''' <summary>The row image: goods or composite, each as itself or as a substitute.</summary>

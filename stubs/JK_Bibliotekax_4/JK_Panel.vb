@@ -20,7 +20,7 @@ Public Class JK_Panel
 
     Private ReadOnly Tytul As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleLeft, .Font = New Font(SystemFonts.DefaultFont, FontStyle.Bold)}
     Private ReadOnly Pasek As New Panel With {.Dock = DockStyle.Top, .Height = 24}
-    Private ReadOnly Przyciski As New FlowLayoutPanel With {.Dock = DockStyle.Right, .Width = 46, .FlowDirection = FlowDirection.TopDown, .AutoScroll = True}
+    Private ReadOnly Przyciski As New FlowLayoutPanel With {.Dock = DockStyle.Right, .Width = 72, .FlowDirection = FlowDirection.TopDown}
     Private _Wysokosc As Integer = 150
 
     Public Sub New()
