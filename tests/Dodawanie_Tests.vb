@@ -138,6 +138,9 @@ Public Class Dodawanie_Tests
                Odpowiedz(Of Form_Cennik)(Sub(c)
                                              Dim _Grid = c.JK_Panel1.DataGridView
                                              _Kolumny = _Grid.Columns.Cast(Of DataGridViewColumn).Where(Function(k) k.Visible).Select(Function(k) k.Name).ToList
+                                             ' The group of the current line's product: its code's first two characters.
+                                             Assert.Equal("FA", c.ComboBox_Lista_Grup_Towarowych.Text)
+                                             Assert.Equal({"FA-001", "FA-002"}, Kolumna(_Grid, "Pozycje_Indeks"))
                                              Dim _Wiersz = Wybierz(_Grid, "Pozycje_Indeks", "FA-002").Index
                                              Kliknij(_Grid, _Wiersz, "KRAKOW")
                                              c.Button_Zamknij.PerformClick()
