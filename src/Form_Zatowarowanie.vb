@@ -194,6 +194,8 @@ Public Class Form_Zatowarowanie
         ' The customer-specific recipe is tried first. The recipe for 'WSZYSCY' is used only when
         ' the customer has none. If neither exists the method returns here, and the grid and
         ' Podstaw_Dane are left untouched.
+        ' Mono reads the new list at the old index while binding it: unbound first, as .NET starts it.
+        Form__Ilosc.ComboBox1.DataSource = Nothing
         Dim _tablica_riks As DataTable = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(_twr_KOD.Trim) & "' and (Pdr_Kod='" & Sql_Tekst(Dok_Kontrahent.Trim) & "')", "", False)
         If _tablica_riks.Rows.Count > 0 Then
             Form__Ilosc.ComboBox1.DataSource = _tablica_riks
@@ -295,6 +297,8 @@ Public Class Form_Zatowarowanie
         If Parameters.ToString.Trim = "" Then
             ' Without a command-line ID the document comes from the selection dialog. Cancelling
             ' it ends the process, because End exits at once and skips FormClosing.
+            ' Mono keeps the last run's OK, so the close box would not cancel; .NET starts with None.
+            Form_Wybor_Dokumentu.DialogResult = DialogResult.None
             If Form_Wybor_Dokumentu.ShowDialog(Me) <> DialogResult.OK Then
                 End
             End If
@@ -479,6 +483,7 @@ Public Class Form_Zatowarowanie
                                     End If
                                 Next
                                 Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Refresh()
+                                Form__Ilosc.DialogResult = DialogResult.None  ' Mono keeps the last run's OK (see Wywolaj_Dokument)
                                 If Form__Ilosc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
                                     For Each _pozycja As DataGridViewRow In Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows
@@ -553,6 +558,7 @@ Public Class Form_Zatowarowanie
                                         End If
                                     Next
                                     Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Refresh()
+                                    Form__Ilosc.DialogResult = DialogResult.None  ' Mono keeps the last run's OK (see Wywolaj_Dokument)
                                     If Form__Ilosc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
                                         For Each _pozycja As DataGridViewRow In Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows
@@ -617,6 +623,8 @@ Public Class Form_Zatowarowanie
                                         ' and the 'WSZYSCY' recipes are offered together, and the
                                         ' user picks one in the combo.
                                         Dim _tablica_riks As DataTable = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(JK_Panel1.DataGridView.SelectedRows(0).Cells("Pozycje_Indeks").Value) & "' and (Pdr_Kod='" & Sql_Tekst(Dok_Kontrahent) & "' or Pdr_Kod='WSZYSCY')", "", False)
+                                        ' Unbound first for Mono, as in rozwin_towary_zlozone.
+                                        Form__Ilosc.ComboBox1.DataSource = Nothing
                                         Form__Ilosc.ComboBox1.DataSource = _tablica_riks
                                         Form__Ilosc.ComboBox1.DisplayMember = "Pdr_Nazwa"
                                         Form__Ilosc.ComboBox1.ValueMember = "PDR_PDRID"
@@ -626,6 +634,7 @@ Public Class Form_Zatowarowanie
                                         ' change.
                                         Form__Ilosc.ComboBox1_SelectedValueChanged(sender, e)
                                         Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Refresh()
+                                        Form__Ilosc.DialogResult = DialogResult.None  ' Mono keeps the last run's OK (see Wywolaj_Dokument)
                                         If Form__Ilosc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
                                             For Each _pozycja As DataGridViewRow In Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows

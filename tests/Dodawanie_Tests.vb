@@ -40,6 +40,15 @@ Public Class Dodawanie_Tests
                Zaznacz_i_dodaj(Okno.JK_Panel2, "Zamienniki_Indeks", "FA-002", 1)
                Assert.Equal(12D, Pozycje.Rows(1).Cells("Pozycje_Cena").Value)
                Assert.Equal(Color.White, Pozycje.Rows(1).Cells("Pozycje_Cena").Style.BackColor)
+               ' The same dialog cancelled after that OK adds nothing.
+               Wybierz(Pozycje, "Pozycje_Indeks", "FA-001")
+               Wybierz(Okno.JK_Panel2.DataGridView, "Zamienniki_Indeks", "FA-002").Cells(0).Value = True
+               Odpowiedz(Of Form__Ilosc)(Sub(f)
+                                             f.DataGridView_Pozycje_RO_Ilosci.Rows(0).Cells("DodacIlosc").Value = 1
+                                             f.Button_Anuluj.PerformClick()
+                                         End Sub)
+               Okno.JK_Panel2.JK_Panel_Button1.PerformClick()
+               Assert.Equal(4, Pozycje.Rows.Count)
            End Sub)
     End Sub
 
@@ -127,6 +136,22 @@ Public Class Dodawanie_Tests
                Assert.Equal({"2", "1", "2", "2", "1"}, Kolumna(Pozycje, "Pozycje_Ilosc").Skip(1).Take(5))
            End Sub)
         Assert.Equal({"NOWAK", "WSZYSCY"}, _Receptury.OrderBy(Function(k) k))
+    End Sub
+
+    <Fact>
+    Public Sub RO_rozwijany_jedyna_receptura_po_wyborze_drugiej_w_poprzednim()
+        UI(Sub()
+               Otworz("RO", "RO/1/2026")
+               Wybierz(Pozycje, "Pozycje_Indeks", "ZE-001")
+               Odpowiedz(Of Form__Ilosc)(Sub(f)
+                                             f.ComboBox1.SelectedIndex = 1
+                                             f.Button_Zamknij.PerformClick()
+                                         End Sub)
+               Okno.JK_Panel1.JK_Panel_Button6.PerformClick()
+               ' The same quantity dialog, now bound to RO/2/2026's one recipe ('WSZYSCY').
+               Otworz("RO", "RO/2/2026")
+               Assert.Equal({"ZE-001", "TA-001", "PE-001", "FA-001"}, Kolumna(Pozycje, "Pozycje_Indeks"))
+           End Sub)
     End Sub
 
     <Fact>

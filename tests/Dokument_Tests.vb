@@ -19,6 +19,19 @@ Public Class Dokument_Tests
     End Sub
 
     <Fact>
+    Public Sub Bez_bazy_funkcje_SQL_nie_rzucaja()
+        UI(Sub()
+               Dim _Polaczenie = Module_JK_Tabele.Polaczenie
+               Module_JK_Tabele.Polaczenie = New Npgsql.NpgsqlConnection("Host=localhost;Port=1;Username=postgres")
+               Try
+                   Module_Funkcje_SQL.Funkcje_SQL()
+               Finally
+                   Module_JK_Tabele.Polaczenie = _Polaczenie
+               End Try
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Wybor_dokumentu_pokazuje_bufor_kazdego_typu()
         Dim _Listy As New Dictionary(Of String, List(Of String))
         UI(Sub()

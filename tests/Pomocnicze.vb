@@ -105,8 +105,6 @@ Public Module Pomocnicze
     ''' </summary>
     Public Sub Otworz(_Typ As String, _Numer As String, Optional _W_Oknie_Wyboru As Action(Of Form_Wybor_Dokumentu) = Nothing)
         Dane_Demo()
-        ' A fresh quantity dialog: Mono's combo box keeps a stale selection across data sources.
-        JK_Zatowarowanie.My.MyProject.Forms.Form__Ilosc = Nothing
         If Not Okno.Visible Then
             Okno.Show()
             Bledy.Clear()

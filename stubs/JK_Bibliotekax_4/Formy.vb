@@ -173,6 +173,8 @@ Public Module Module_JK_Progress
 
     Public Sub JK_Progres_Ukryj(_Progress As JK_Progress)
         _Progress.Close()
+        ' Mono leaves the window on screen when its owner is the visible modal picker: Dispose removes it.
+        _Progress.Dispose()
     End Sub
 
 End Module

@@ -53,9 +53,13 @@ Public Module Module_JK_Tabele
         If _Warunki.Trim <> "" Then _Sql &= " WHERE " & _Warunki
         If _Kolejnosc.Trim <> "" Then _Sql &= " ORDER BY " & _Kolejnosc
         Dim _Tabela As New DataTable
-        Using _Adapter As New NpgsqlDataAdapter(Polecenie(_Sql, _Timeout, _Parametry))
-            _Adapter.Fill(_Tabela)
-        End Using
+        Try
+            Using _Adapter As New NpgsqlDataAdapter(Polecenie(_Sql, _Timeout, _Parametry))
+                _Adapter.Fill(_Tabela)
+            End Using
+        Catch ex As Exception
+            Blad(ex, _Pokaz_Blad)
+        End Try
         Return _Tabela
     End Function
 
@@ -69,10 +73,20 @@ Public Module Module_JK_Tabele
     End Function
 
     Public Function Tabela_WykonajPolecenie(_Sql As String, Optional _Pokaz_Blad As Boolean = True, Optional _Timeout As Integer = 0) As Integer
-        Using _Polecenie = Polecenie(_Sql, _Timeout, Nothing)
-            Return _Polecenie.ExecuteNonQuery()
-        End Using
+        Try
+            Using _Polecenie = Polecenie(_Sql, _Timeout, Nothing)
+                Return _Polecenie.ExecuteNonQuery()
+            End Using
+        Catch ex As Exception
+            Blad(ex, _Pokaz_Blad)
+            Return 0
+        End Try
     End Function
+
+    ''' <summary>A failed query does not throw: it is shown only when the caller asks for it.</summary>
+    Private Sub Blad(ex As Exception, _Pokaz_Blad As Boolean)
+        If _Pokaz_Blad Then JK_Komunikat(JK_Funkcje_Graficzne._Tlo.Czerwony, JK_Funkcje_Graficzne._Ikona.Wielki_Wykrzycznik, "Błąd", "Błąd zapytania:|" & ex.Message)
+    End Sub
 
     ' Availability: stock minus reservations on each product's and warehouse's latest stock row
     ' (cdn.TwrIlosci) not after the given date.
