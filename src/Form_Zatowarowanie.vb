@@ -483,7 +483,6 @@ Public Class Form_Zatowarowanie
                                     End If
                                 Next
                                 Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Refresh()
-                                Form__Ilosc.DialogResult = DialogResult.None  ' Mono keeps the last run's OK (see Wywolaj_Dokument)
                                 If Form__Ilosc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
                                     For Each _pozycja As DataGridViewRow In Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows
@@ -558,7 +557,6 @@ Public Class Form_Zatowarowanie
                                         End If
                                     Next
                                     Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Refresh()
-                                    Form__Ilosc.DialogResult = DialogResult.None  ' Mono keeps the last run's OK (see Wywolaj_Dokument)
                                     If Form__Ilosc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
                                         For Each _pozycja As DataGridViewRow In Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows
@@ -634,7 +632,6 @@ Public Class Form_Zatowarowanie
                                         ' change.
                                         Form__Ilosc.ComboBox1_SelectedValueChanged(sender, e)
                                         Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Refresh()
-                                        Form__Ilosc.DialogResult = DialogResult.None  ' Mono keeps the last run's OK (see Wywolaj_Dokument)
                                         If Form__Ilosc.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
 
                                             For Each _pozycja As DataGridViewRow In Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows

@@ -40,6 +40,14 @@ Public Class Form__Ilosc
     End Sub
 
     ''' <summary>
+    ''' Mono keeps the last run's OK, so Cancel or the close box would return it: each showing starts
+    ''' with None, as .NET's ShowDialog does.
+    ''' </summary>
+    Private Sub Form__Ilosc_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
+        If Visible Then DialogResult = DialogResult.None
+    End Sub
+
+    ''' <summary>
     ''' Closing without setting DialogResult makes a modal dialog return Cancel.
     ''' </summary>
     Private Sub Button_Anuluj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Anuluj.Click
