@@ -30,10 +30,10 @@ Public Class Form_Cennik
         Next
 
         _Ilosc_Dostepna = 0
-        ' The quantity stays 0 unless a marked column was found, its index is below the
-        ' selected-cell count, and that cell holds a value. A zero quantity leads to the
+        ' The quantity stays 0 unless a marked column was found, a cell is selected, and the
+        ' marked column's cell in that cell's row holds a value. A zero quantity leads to the
         ' zero-stock message below.
-        If _Nr_Kolumny_Magazynu > -1 AndAlso _Nr_Kolumny_Magazynu < Me.JK_Panel1.DataGridView.SelectedCells.Count AndAlso Not IsNothing(Me.JK_Panel1.DataGridView.SelectedCells(_Nr_Kolumny_Magazynu).Value) Then _Ilosc_Dostepna = JK_Null(Me.JK_Panel1.DataGridView.SelectedCells(_Nr_Kolumny_Magazynu).Value, 0)
+        If _Nr_Kolumny_Magazynu > -1 AndAlso Me.JK_Panel1.DataGridView.SelectedCells.Count > 0 AndAlso Not IsNothing(Me.JK_Panel1.DataGridView.SelectedCells(0).OwningRow.Cells(_Nr_Kolumny_Magazynu).Value) Then _Ilosc_Dostepna = JK_Null(Me.JK_Panel1.DataGridView.SelectedCells(0).OwningRow.Cells(_Nr_Kolumny_Magazynu).Value, 0)
 
 
         If _Ilosc_Dostepna <> 0 Then
@@ -52,7 +52,7 @@ Public Class Form_Cennik
                                                             "Twr_Kod='" & Replace("" & Me.JK_Panel1.DataGridView.SelectedRows(0).Cells("Pozycje_Indeks").Value, "'", "''") & "'", "", False)
 
                     ' When the code is not found in CDN.Towary, -1 is stored as a placeholder in
-                    ' the composite, unit and EAN cells.
+                    ' the composite, unit and EAN cells, and the line keeps the cloned item ID.
                     If _Tabela_DW.Rows.Count > 0 Then
                         _Nowy_Wiersz.Cells(Form_Zatowarowanie.JK_Panel1.DataGridView.Columns("Pozycje_Zlozony").Index).Value = _Tabela_DW.Rows(0).Item("Twr_Produkt")
                         _Nowy_Wiersz.Cells(Form_Zatowarowanie.JK_Panel1.DataGridView.Columns("Pozycje_JM").Index).Value = _Tabela_DW.Rows(0).Item("Twr_JM")
@@ -63,7 +63,7 @@ Public Class Form_Cennik
                         _Nowy_Wiersz.Cells(Form_Zatowarowanie.JK_Panel1.DataGridView.Columns("Pozycje_Ean").Index).Value = -1
                     End If
 
-                    _Nowy_Wiersz.Cells(Form_Zatowarowanie.JK_Panel1.DataGridView.Columns("Pozycje_ID").Index).Value = _Tabela_DW.Rows(0).Item("Twr_twrID")
+                    If _Tabela_DW.Rows.Count > 0 Then _Nowy_Wiersz.Cells(Form_Zatowarowanie.JK_Panel1.DataGridView.Columns("Pozycje_ID").Index).Value = _Tabela_DW.Rows(0).Item("Twr_twrID")
                     _Nowy_Wiersz.Cells(Form_Zatowarowanie.JK_Panel1.DataGridView.Columns("Pozycje_Zamiennik").Index).Value = True
                     ' The substitute keeps the item number of the line it replaces.
                     _Nowy_Wiersz.Cells(Form_Zatowarowanie.JK_Panel1.DataGridView.Columns("Pozycje_LP").Index).Value = Form_Zatowarowanie.JK_Panel1.DataGridView.SelectedRows(0).Cells("Pozycje_LP").Value

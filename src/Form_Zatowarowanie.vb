@@ -127,15 +127,14 @@ Public Class Form_Zatowarowanie
 
         __Atrybut_Zamiennik_ZA = JK_Rejestry.Rejestr_Odczytaj("Atrybut_Zamiennik_ZA", False)
         __Atrybut_IndeksZlozonego = JK_Rejestry.Rejestr_Odczytaj("Atrybut_IndeksZlozonego", False)
-        ' The interval is at least 1 second. Example: 30 gives a timer interval of 30000 ms.
-        __Refresh = JK_MAX(1, CInt(JK_Rejestry.Rejestr_Odczytaj("Refresh", False)))
+        ' The interval is held to NumericUpDown1's 10 to 999 seconds. Example: 30 gives a timer
+        ' interval of 30000 ms, and a stored 5 gives 10000 ms.
+        __Refresh = Math.Min(999, JK_MAX(10, CInt(JK_Rejestry.Rejestr_Odczytaj("Refresh", False))))
         ' Only the exact text "1" turns on adding the document quantity to availability.
         __Dodawac_Ilosc_Z_Dokumentu = IIf(JK_Rejestry.Rejestr_Odczytaj("Dodawac_Ilosc_Z_Dokumentu", False) = "1", True, False)
         Timer1.Interval = __Refresh * 1000
         Timer1.Enabled = True
-        ' NumericUpDown1 accepts only 10 to 999, so a stored Refresh outside that range cannot be
-        ' assigned here. Setting the value raises ValueChanged, which writes the same interval
-        ' again.
+        ' Setting the value raises ValueChanged, which writes the same interval again.
         NumericUpDown1.Value = __Refresh
 
         ustaw_JK_Panel1(JK_Panel1)
@@ -222,7 +221,8 @@ Public Class Form_Zatowarowanie
             ' No dialog is shown in this path, so the quantity is capped at the stock available.
             ' Example: 8 wanted with 5 available adds 5.
             If _pozycja.Cells("DodacIlosc").Value > _pozycja.Cells("Dostepne").Value Then _pozycja.Cells("DodacIlosc").Value = _pozycja.Cells("Dostepne").Value
-            If Not IsNothing(_pozycja.Cells("DodacIlosc").Value) Then
+            ' A component with no stock left is skipped, as in the paths with a dialog.
+            If Not IsNothing(_pozycja.Cells("DodacIlosc").Value) AndAlso _pozycja.Cells("DodacIlosc").Value > 0 Then
                 ' The parent line is passed in through the selection, not through a parameter. The
                 ' caller must select the composite row before calling, or SelectedRows(0) points
                 ' at the wrong line or fails.
@@ -416,7 +416,7 @@ Public Class Form_Zatowarowanie
             If _HEDERE_Panel = "LUPA" Then
                 Form_Ilosc_Pozycji.ShowDialog(Me)
             Else
-                If _HEDERE_Panel = "KOSZ" Then
+                If _HEDERE_Panel = "KOSZ" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
                     ' Rows are removed only when the first dialog button is chosen. A selected row
                     ' is required to build the message.
                     If JK_Komunikat(JK_Funkcje_Graficzne._Tlo.Pomaranczowy, JK_Funkcje_Graficzne._Ikona.Uwaga, _
@@ -426,7 +426,7 @@ Public Class Form_Zatowarowanie
                         Policz_Ilosci()
                     End If
                 Else
-                    If _HEDERE_Panel = "W_GORE" Then
+                    If _HEDERE_Panel = "W_GORE" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
                         Dim Select_Clone_Row As DataGridViewRow = JK_Panel1.DataGridView.SelectedRows(0).Clone
                         If JK_Panel1.DataGridView.SelectedRows(0).Index > 0 Then
                             Dim indx As Integer = JK_Panel1.DataGridView.SelectedRows(0).Index - 1
@@ -442,7 +442,7 @@ Public Class Form_Zatowarowanie
                             Podstaw_Obrazki()
                         End If
                     Else
-                        If _HEDERE_Panel = "W_DOL" Then
+                        If _HEDERE_Panel = "W_DOL" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
                             Dim Select_Clone_Row As DataGridViewRow = JK_Panel1.DataGridView.SelectedRows(0).Clone
                             If JK_Panel1.DataGridView.SelectedRows(0).Index < JK_Panel1.DataGridView.RowCount - 1 Then
                                 Dim indx As Integer = JK_Panel1.DataGridView.SelectedRows(0).Index + 1
@@ -588,10 +588,10 @@ Public Class Form_Zatowarowanie
                                                     _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Indeks").Index).Value = _pozycja.Cells(Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Columns("Indeks").Index).Value
                                                     _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Nazwa").Index).Value = _pozycja.Cells(Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Columns("Nazwa").Index).Value
                                                     _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Ilosc").Index).Value = Format(_pozycja.Cells(Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Columns("DodacIlosc").Index).Value, "#########0")
-                                                    ' The line takes the warehouse chosen in the dialog.
-                                                    ' Pozycje_Zamiennik_Magazyn is not set here, so the
-                                                    ' cloned value from the parent remains.
+                                                    ' The line takes the warehouse chosen in the dialog,
+                                                    ' also as the one the stock refresh reads.
                                                     _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Magazyn").Index).Value = _pozycja.Cells(Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Columns("Magazyn").Index).Value
+                                                    _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Zamiennik_Magazyn").Index).Value = _pozycja.Cells(Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Columns("Magazyn").Index).Value
                                                     _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Cena").Index).Value = JK_Panel1.DataGridView.SelectedRows(0).Cells("Pozycje_Cena").Value
                                                     _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Dostepne").Index).Value = Format(_pozycja.Cells(Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Columns("Dostepne").Index).Value, "#########0")
                                                     _nowy_row.Cells(JK_Panel1.DataGridView.Columns("Pozycje_Ilosc_Z_Dok").Index).Value = 0
@@ -607,7 +607,7 @@ Public Class Form_Zatowarowanie
 
                                     End If
                                 Else
-                                    If _HEDERE_Panel = "UZUPELNIJ" Then
+                                    If _HEDERE_Panel = "UZUPELNIJ" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
 
                                         Form__Ilosc.Text = "Uzupełnianie o indeksy fizyczne dla kontrahenta: " & Dok_Kontrahent
                                         Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows.Clear()

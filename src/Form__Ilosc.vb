@@ -99,6 +99,8 @@ Public Class Form__Ilosc
                     Me.DataGridView_Pozycje_RO_Ilosci.Rows(Rowdx).Cells("Dostepne").Value = 0
                 End If
             Next
+            ' The rows are added by hand, so the grid's DataSourceChanged does not follow them.
+            Button_Zamknij.Enabled = DataGridView_Pozycje_RO_Ilosci.RowCount > 0
         End If
         Me.DataGridView_Pozycje_RO_Ilosci.Select()
         If Me.DataGridView_Pozycje_RO_Ilosci.Rows.Count > 0 Then

@@ -85,6 +85,9 @@ Public Class Dodawanie_Tests
                Zaznacz_i_dodaj(Okno.JK_Panel3, "Stany_Magazyn", "KRAKOW", 3)
                Dim _Nowa = Pozycje.Rows(1)
                Assert.Equal({"FA-001", "KRAKOW", "3", "15"}, {"Pozycje_Indeks", "Pozycje_Magazyn", "Pozycje_Ilosc", "Pozycje_Dostepne"}.Select(Function(k) CStr(_Nowa.Cells(k).Value)))
+               ' The stock refresh reads KRAKOW for it too.
+               Wywolaj("Timer1_Tick")
+               Assert.Equal("15", _Nowa.Cells("Pozycje_Dostepne").Value)
                Assert.Equal("Pozycji: 4   Ilość: 7   Wartość netto: 118.00", Okno.SS_Dolny.Items(0).Text)
            End Sub)
     End Sub
@@ -175,6 +178,15 @@ Public Class Dodawanie_Tests
                Assert.Equal({"FA-002", "0", "SC_GLOWNY", "KRAKOW", "FA-001"}, {"Pozycje_Indeks", "Pozycje_Ilosc", "Pozycje_Magazyn", "Pozycje_Zamiennik_Magazyn", "Pozycje_Zamiennik_Za"}.Select(Function(k) CStr(_Nowa.Cells(k).Value)))
                ' The price list's add is followed by the stock refresh, from the line's own warehouse.
                Assert.Equal("3", _Nowa.Cells("Pozycje_Dostepne").Value)
+               ' A code gone from the products table meanwhile: placeholders and the substituted line's item ID.
+               Odpowiedz(Of Form_Cennik)(Sub(c)
+                                             Kliknij(c.JK_Panel1.DataGridView, Wybierz(c.JK_Panel1.DataGridView, "Pozycje_Indeks", "FA-002").Index, "KRAKOW")
+                                             Module_JK_Tabele.Tabela_WykonajPolecenie("UPDATE cdn.Towary SET Twr_Kod = 'FA-002X' WHERE Twr_Kod = 'FA-002'")
+                                             c.Button_Zamknij.PerformClick()
+                                         End Sub, Function(c) c.JK_Panel1.DataGridView.Rows.Count > 0)
+               Wybierz(Pozycje, "Pozycje_Indeks", "FA-001")
+               Okno.JK_Panel1.JK_Panel_Button1.PerformClick()
+               Assert.Equal({"FA-002", "-1", "1"}, {"Pozycje_Indeks", "Pozycje_JM", "Pozycje_ID"}.Select(Function(k) CStr(Pozycje.Rows(1).Cells(k).Value)))
            End Sub)
         ' Group FA: FA-003 has no stock anywhere; SC_POZNAN has none of the group.
         Assert.Equal({"Pozycje_Indeks", "Pozycje_Nazwa", "Pozycje_JM", "KRAKOW", "SC_GLOWNY"}, _Kolumny)

@@ -15,6 +15,21 @@ Public Class Dokument_Tests
                Assert.Equal(4D, Module_JK_Tabele.Tabela_Select("Dostepne", "dbo.JK_DostepneMagTwr('2026-12-15', 1, 1)", "").Rows(0)(0))
                Assert.Equal(0, Module_JK_Tabele.Tabela_Select("Dostepne", "dbo.JK_DostepneMagTwr('2026-10-01', 1, 1)", "").Rows.Count)
                Assert.Equal({"KRAKOW", "SC_POZNAN"}, Module_JK_Tabele.Tabela_Select("Mag_Symbol", "dbo.JK_Dostepne_not_MAG('2026.12.01', 1)", "TwrId = 1", "Mag_Symbol").Rows.Cast(Of DataRow).Select(Function(r) r(0)))
+               ' A stored refresh below the box's 10 seconds loads as 10.
+               Dim _Refresh = Module_Form_Zatowarowanie.__Refresh
+               JK_Rejestry.Rejestr_Zapisz("Refresh", "5")
+               Dim _Okno As New Form_Zatowarowanie
+               Try
+                   Try
+                       Wywolaj("JK_Zatowarowanie_Load", _Okno)
+                   Catch ' Load goes on to read the runner's command line as a document ID.
+                   End Try
+                   Assert.Equal(10D, _Okno.NumericUpDown1.Value)
+               Finally
+                   _Okno.Dispose()
+                   JK_Rejestry.Rejestr_Zapisz("Refresh", "999")
+                   Module_Form_Zatowarowanie.__Refresh = _Refresh
+               End Try
            End Sub)
     End Sub
 

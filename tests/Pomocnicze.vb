@@ -143,9 +143,10 @@ Public Module Pomocnicze
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(_Grid, {New DataGridViewCellEventArgs(_Grid.Columns(_Kolumna).Index, _Wiersz)})
     End Sub
 
-    ''' <summary>Calls a private handler of the main window (the timer tick).</summary>
-    Public Sub Wywolaj(_Metoda As String)
-        GetType(Form_Zatowarowanie).GetMethod(_Metoda, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Okno, {Okno, EventArgs.Empty})
+    ''' <summary>Calls a private handler of the main window (the timer tick), or of another one.</summary>
+    Public Sub Wywolaj(_Metoda As String, Optional _Okno As Form_Zatowarowanie = Nothing)
+        If _Okno Is Nothing Then _Okno = Okno
+        GetType(Form_Zatowarowanie).GetMethod(_Metoda, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(_Okno, {_Okno, EventArgs.Empty})
     End Sub
 
     Public Function Kolumna(_Grid As DataGridView, _Nazwa As String) As List(Of String)
