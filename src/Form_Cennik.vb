@@ -133,7 +133,7 @@ Public Class Form_Cennik
     ''' </summary>
     Dim _Shown As Boolean = False
 
-    Private Sub Form__Ilosc_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub Form_Cennik_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
         _Shown = True
 
@@ -164,7 +164,7 @@ Public Class Form_Cennik
         Me.Refresh()
 
         ' The grid filter is read from the combo text, so the group must be set before this call.
-        Wczytaj_Elementy1()
+        Wczytaj_Cennik()
 
         If Me.JK_Panel1.DataGridView.Rows.Count > 0 Then
             Me.JK_Panel1.DataGridView.Rows(0).Selected = True
@@ -245,7 +245,7 @@ Public Class Form_Cennik
 
     End Sub
 
-    Sub Wczytaj_Elementy1()
+    Sub Wczytaj_Cennik()
 
         JK_Panel1.JK_Panel_Text = "Cennik - wczytywanie danych, proszę czekać ..."
 
@@ -328,7 +328,7 @@ Public Class Form_Cennik
         Me.JK_Panel1.BackgroundImage = My.Resources.Resources.Czerwony
         Me.Refresh()
 
-        Wczytaj_Elementy1()
+        Wczytaj_Cennik()
 
         ' The selection is cleared after each reload, so the user has to pick the product and
         ' warehouse again.

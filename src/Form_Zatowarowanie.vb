@@ -195,13 +195,13 @@ Public Class Form_Zatowarowanie
         ' Podstaw_Dane are left untouched.
         ' Mono reads the new list at the old index while binding it: unbound first, as .NET starts it.
         Form__Ilosc.ComboBox1.DataSource = Nothing
-        Dim _tablica_riks As DataTable = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(_twr_KOD.Trim) & "' and (Pdr_Kod='" & Sql_Tekst(Dok_Kontrahent.Trim) & "')", "", False)
-        If _tablica_riks.Rows.Count > 0 Then
-            Form__Ilosc.ComboBox1.DataSource = _tablica_riks
+        Dim _tablica_receptur As DataTable = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(_twr_KOD.Trim) & "' and (Pdr_Kod='" & Sql_Tekst(Dok_Kontrahent.Trim) & "')", "", False)
+        If _tablica_receptur.Rows.Count > 0 Then
+            Form__Ilosc.ComboBox1.DataSource = _tablica_receptur
         Else
-            _tablica_riks = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(_twr_KOD.Trim) & "' and (Pdr_Kod='WSZYSCY')", "", False)
-            If _tablica_riks.Rows.Count > 0 Then
-                Form__Ilosc.ComboBox1.DataSource = _tablica_riks
+            _tablica_receptur = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(_twr_KOD.Trim) & "' and (Pdr_Kod='WSZYSCY')", "", False)
+            If _tablica_receptur.Rows.Count > 0 Then
+                Form__Ilosc.ComboBox1.DataSource = _tablica_receptur
             Else
                 Exit Sub
             End If
@@ -391,16 +391,16 @@ Public Class Form_Zatowarowanie
     ''' </summary>
     Public Sub JK_Panel_Button_Klik(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        Dim _HEDERE_Panel As Object
-        Dim _b As Button
+        Dim _Akcja As Object
+        Dim _Przycisk As Button
 
-        _b = sender
+        _Przycisk = sender
 
-        _HEDERE_Panel = _b.Image.Tag
+        _Akcja = _Przycisk.Image.Tag
 
         ' The action is chosen by the Tag of the button's image, so a button whose image has no
         ' Tag matches none of the branches.
-        If _HEDERE_Panel = "DODAJ" Then
+        If _Akcja = "DODAJ" Then
             If JK_Panel1.DataGridView.SelectedRows.Count > 0 Then Form_Cennik._Biezacy_TwrID = JK_Panel1.DataGridView.SelectedRows(0).Cells("Pozycje_ID").Value Else Form_Cennik._Biezacy_TwrID = -1
 
             ' The price list grid is unbound before opening, so it does not show data left from
@@ -413,10 +413,10 @@ Public Class Form_Zatowarowanie
             ' availability.
             Timer1_Tick(sender, e)
         Else
-            If _HEDERE_Panel = "LUPA" Then
+            If _Akcja = "LUPA" Then
                 Form_Ilosc_Pozycji.ShowDialog(Me)
             Else
-                If _HEDERE_Panel = "KOSZ" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
+                If _Akcja = "KOSZ" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
                     ' Rows are removed only when the first dialog button is chosen. A selected row
                     ' is required to build the message.
                     If JK_Komunikat(JK_Funkcje_Graficzne._Tlo.Pomaranczowy, JK_Funkcje_Graficzne._Ikona.Uwaga, _
@@ -426,7 +426,7 @@ Public Class Form_Zatowarowanie
                         Policz_Ilosci()
                     End If
                 Else
-                    If _HEDERE_Panel = "W_GORE" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
+                    If _Akcja = "W_GORE" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
                         Dim Select_Clone_Row As DataGridViewRow = JK_Panel1.DataGridView.SelectedRows(0).Clone
                         If JK_Panel1.DataGridView.SelectedRows(0).Index > 0 Then
                             Dim indx As Integer = JK_Panel1.DataGridView.SelectedRows(0).Index - 1
@@ -442,7 +442,7 @@ Public Class Form_Zatowarowanie
                             Podstaw_Obrazki()
                         End If
                     Else
-                        If _HEDERE_Panel = "W_DOL" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
+                        If _Akcja = "W_DOL" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
                             Dim Select_Clone_Row As DataGridViewRow = JK_Panel1.DataGridView.SelectedRows(0).Clone
                             If JK_Panel1.DataGridView.SelectedRows(0).Index < JK_Panel1.DataGridView.RowCount - 1 Then
                                 Dim indx As Integer = JK_Panel1.DataGridView.SelectedRows(0).Index + 1
@@ -457,7 +457,7 @@ Public Class Form_Zatowarowanie
                                 Podstaw_Obrazki()
                             End If
                         Else
-                            If _HEDERE_Panel = "GORA" Then
+                            If _Akcja = "GORA" Then
                                 Form__Ilosc.Text = "Dodaj zamiennik"
                                 Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows.Clear()
 
@@ -535,7 +535,7 @@ Public Class Form_Zatowarowanie
                                     Koloruj_Cele(TableLayoutPanel1.Controls(0))
                                 End If
                             Else
-                                If _HEDERE_Panel = "MM" Then
+                                If _Akcja = "MM" Then
                                     Form__Ilosc.Text = "Dodaj indeks z innego magazynu"
                                     Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows.Clear()
 
@@ -607,7 +607,7 @@ Public Class Form_Zatowarowanie
 
                                     End If
                                 Else
-                                    If _HEDERE_Panel = "UZUPELNIJ" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
+                                    If _Akcja = "UZUPELNIJ" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
 
                                         Form__Ilosc.Text = "Uzupełnianie o indeksy fizyczne dla kontrahenta: " & Dok_Kontrahent
                                         Form__Ilosc.DataGridView_Pozycje_RO_Ilosci.Rows.Clear()
@@ -620,10 +620,10 @@ Public Class Form_Zatowarowanie
                                         ' Unlike the automatic path, both the customer's recipes
                                         ' and the 'WSZYSCY' recipes are offered together, and the
                                         ' user picks one in the combo.
-                                        Dim _tablica_riks As DataTable = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(JK_Panel1.DataGridView.SelectedRows(0).Cells("Pozycje_Indeks").Value) & "' and (Pdr_Kod='" & Sql_Tekst(Dok_Kontrahent) & "' or Pdr_Kod='WSZYSCY')", "", False)
+                                        Dim _tablica_receptur As DataTable = Tabela_Select("CDN.ProdReceptury.*, CDN.Towary.*", "CDN.ProdReceptury INNER JOIN CDN.Towary ON CDN.ProdReceptury.PdR_TwrId = CDN.Towary.Twr_TwrId", "Twr_Kod='" & Sql_Tekst(JK_Panel1.DataGridView.SelectedRows(0).Cells("Pozycje_Indeks").Value) & "' and (Pdr_Kod='" & Sql_Tekst(Dok_Kontrahent) & "' or Pdr_Kod='WSZYSCY')", "", False)
                                         ' Unbound first for Mono, as in rozwin_towary_zlozone.
                                         Form__Ilosc.ComboBox1.DataSource = Nothing
-                                        Form__Ilosc.ComboBox1.DataSource = _tablica_riks
+                                        Form__Ilosc.ComboBox1.DataSource = _tablica_receptur
                                         Form__Ilosc.ComboBox1.DisplayMember = "Pdr_Nazwa"
                                         Form__Ilosc.ComboBox1.ValueMember = "PDR_PDRID"
                                         Form__Ilosc.ComboBox1.Text = Dok_Kontrahent

@@ -61,42 +61,42 @@ Public Class Form__Ilosc
     End Sub
 
     Public Sub ComboBox1_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedValueChanged
-        Dim Rowdx As Integer
+        Dim _numer_wiersza As Integer
         ' Only an Integer recipe id reloads the grid; any other value leaves the current rows in
         ' place.
         If TypeOf Me.ComboBox1.SelectedValue Is Integer Then
             Me.DataGridView_Pozycje_RO_Ilosci.Rows.Clear()
-            Rowdx = 0
+            _numer_wiersza = 0
             For Each row As DataRow In Tabela_Select("PdR_Ilosc, CDN.ProdSkladniki.*, CDN.Towary.*", " CDN.ProdSkladniki INNER JOIN " & _
                                                                     "CDN.Towary ON CDN.ProdSkladniki.PdS_TwrId = CDN.Towary.Twr_TwrId INNER JOIN " & _
                                                                     "CDN.ProdReceptury ON CDN.ProdSkladniki.PdS_PdRId = CDN.ProdReceptury.PdR_PdRId", _
                                                        "PdS_PdRId=" & Me.ComboBox1.SelectedValue, "", False, 0).Rows
-                Rowdx = Me.DataGridView_Pozycje_RO_Ilosci.Rows.Add
-                Me.DataGridView_Pozycje_RO_Ilosci.Rows(Rowdx).Cells("Indeks").Value = row.Item("Twr_Kod")
-                Me.DataGridView_Pozycje_RO_Ilosci.Rows(Rowdx).Cells("Nazwa").Value = row.Item("Twr_Nazwa")
+                _numer_wiersza = Me.DataGridView_Pozycje_RO_Ilosci.Rows.Add
+                Me.DataGridView_Pozycje_RO_Ilosci.Rows(_numer_wiersza).Cells("Indeks").Value = row.Item("Twr_Kod")
+                Me.DataGridView_Pozycje_RO_Ilosci.Rows(_numer_wiersza).Cells("Nazwa").Value = row.Item("Twr_Nazwa")
                 ' Reads the amount from the row of the first selected cell in the main form's
                 ' grid, so that grid needs at least one selected cell.
-                Dim value = My.Forms.Form_Zatowarowanie.JK_Panel1.DataGridView.Rows(My.Forms.Form_Zatowarowanie.JK_Panel1.DataGridView.SelectedCells.Item(0).RowIndex).Cells("Pozycje_Ilosc").Value
+                Dim _ilosc_pozycji = My.Forms.Form_Zatowarowanie.JK_Panel1.DataGridView.Rows(My.Forms.Form_Zatowarowanie.JK_Panel1.DataGridView.SelectedCells.Item(0).RowIndex).Cells("Pozycje_Ilosc").Value
 
                 ' Scales the recipe to the position's amount: position 10, recipe output PdR_Ilosc
                 ' 5, component PdS_Ilosc 2 gives (10 / 5) * 2 = 4.
-                Me.DataGridView_Pozycje_RO_Ilosci.Rows(Rowdx).Cells("DodacIlosc").Value = (value / row.Item("PdR_Ilosc")) * row.Item("PdS_Ilosc")
-                Dim x As DataTable
+                Me.DataGridView_Pozycje_RO_Ilosci.Rows(_numer_wiersza).Cells("DodacIlosc").Value = (_ilosc_pozycji / row.Item("PdR_Ilosc")) * row.Item("PdS_Ilosc")
+                Dim _tabela_dostepnosc As DataTable
                 ' Only "TAK", in any case, reads stock from the component's warehouse; any other
                 ' value, or the False default, uses the document's warehouse.
                 If JK_Rejestry.Rejestr_Odczytaj("Stan magazynowy dla receptur: TAK - Pobieraj magazyn z pozycji receptur / NIE - pobieraj magazyn z dokumentu", False).ToString.ToUpper = "TAK" Then
                     ' The time is fixed to midnight, so stock is taken at the start of the
                     ' document's operation day.
-                    x = Tabela_Select("*", "dbo.JK_DostepneMagTwr('" & Format(Module_Form_Zatowarowanie.Dok_DataOpe, "yyyy-MM-dd 00:00:00") & "', " & row.Item("PdS_MagId") & ", " & row.Item("PdS_TwrId") & ")", "", "", False, 0)
+                    _tabela_dostepnosc = Tabela_Select("*", "dbo.JK_DostepneMagTwr('" & Format(Module_Form_Zatowarowanie.Dok_DataOpe, "yyyy-MM-dd 00:00:00") & "', " & row.Item("PdS_MagId") & ", " & row.Item("PdS_TwrId") & ")", "", "", False, 0)
                 Else
-                    x = Tabela_Select("*", "dbo.JK_DostepneMagTwr('" & Format(Module_Form_Zatowarowanie.Dok_DataOpe, "yyyy-MM-dd 00:00:00") & "', " & GenerujDokumenty.Dok_Magazyn_ID & ", " & row.Item("PdS_TwrId") & ")", "", "", False, 0)
+                    _tabela_dostepnosc = Tabela_Select("*", "dbo.JK_DostepneMagTwr('" & Format(Module_Form_Zatowarowanie.Dok_DataOpe, "yyyy-MM-dd 00:00:00") & "', " & GenerujDokumenty.Dok_Magazyn_ID & ", " & row.Item("PdS_TwrId") & ")", "", "", False, 0)
                 End If
-                If x.Rows.Count > 0 Then
+                If _tabela_dostepnosc.Rows.Count > 0 Then
                     ' The row was just added, so this cell holds no earlier amount; only the first
                     ' result row is read.
-                    Me.DataGridView_Pozycje_RO_Ilosci.Rows(Rowdx).Cells("Dostepne").Value = x.Rows(0).Item("Dostepne") + Me.DataGridView_Pozycje_RO_Ilosci.Rows(Rowdx).Cells("Dostepne").Value
+                    Me.DataGridView_Pozycje_RO_Ilosci.Rows(_numer_wiersza).Cells("Dostepne").Value = _tabela_dostepnosc.Rows(0).Item("Dostepne") + Me.DataGridView_Pozycje_RO_Ilosci.Rows(_numer_wiersza).Cells("Dostepne").Value
                 Else
-                    Me.DataGridView_Pozycje_RO_Ilosci.Rows(Rowdx).Cells("Dostepne").Value = 0
+                    Me.DataGridView_Pozycje_RO_Ilosci.Rows(_numer_wiersza).Cells("Dostepne").Value = 0
                 End If
             Next
             ' The rows are added by hand, so the grid's DataSourceChanged does not follow them.

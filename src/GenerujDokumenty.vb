@@ -58,11 +58,11 @@ Public Module GenerujDokumenty
                 _Baza = Replace(CStr(JK_Rejestry.Rejestr_Odczytaj("Serwer_Baza_Akronim")), "CDN_", "")
             Else
                 If Not IsNothing(_ComboBox_Bazy_Wielofirmowosc) Then
-                    ' Split always returns at least one element, so ABC(0) exists even when the
+                    ' Split always returns at least one element, so _Czesci(0) exists even when the
                     ' combo text has no ";". Only the text before the first ";" is used as the
                     ' database name.
-                    Dim ABC() As String = _ComboBox_Bazy_Wielofirmowosc.Text.Split(";"c)
-                    _Baza = ABC(0)
+                    Dim _Czesci() As String = _ComboBox_Bazy_Wielofirmowosc.Text.Split(";"c)
+                    _Baza = _Czesci(0)
                 Else
                     _Baza = Replace(CStr(JK_Rejestry.Rejestr_Odczytaj("Serwer_Baza_Akronim")), "CDN_", "")
                 End If
@@ -106,7 +106,7 @@ Public Module GenerujDokumenty
                 ' module settings.
                 If JK_Rejestry.Rejestr_Odczytaj("Wymagane moduły Optimy <KB;KB+;HA;HA+;KP;KH;KH+>").ToString.Trim <> "" Then
 
-                    Dim ABC() As String = JK_Rejestry.Rejestr_Odczytaj("Wymagane moduły Optimy <KB;KB+;HA;HA+;KP;KH;KH+>").ToString.Trim.ToUpper.Split(";"c)
+                    Dim _Wymagane_Moduly() As String = JK_Rejestry.Rejestr_Odczytaj("Wymagane moduły Optimy <KB;KB+;HA;HA+;KP;KH;KH+>").ToString.Trim.ToUpper.Split(";"c)
 
                     Dim CzyKP As Boolean = False
                     Dim CzyKH As Boolean = False
@@ -127,12 +127,12 @@ Public Module GenerujDokumenty
                     Dim CzyKB_Plus As Boolean = False
                     Dim CzyHA_Plus As Boolean = False
 
-                    For Each X As String In ABC
+                    For Each _Modul As String In _Wymagane_Moduly
 
                         ' Tokens are upper-cased but not trimmed, so "KB; HA+" leaves " HA+"
                         ' unmatched. Unknown tokens are ignored without a message. "MAG" and "HA"
                         ' set the same flag.
-                        Select Case X
+                        Select Case _Modul
                             Case "KP" : CzyKP = True
                             Case "KH" : CzyKH = True
                             Case "ST" : CzyST = True
@@ -272,9 +272,9 @@ Public Module GenerujDokumenty
             ' Unless Bez_Niedostepnych is set, rows whose Pozycje_Dostepne is 0 are left off the
             ' document.
             If Bez_Niedostepnych = False Then
-                If pom_row.Cells("Pozycje_Dostepne").Value <> 0 Then Dodaj_Pozycje_Faktury1(Pozycje, pom_row, _Czy_Mozna_Kasowac_NIE_Zlozone)
+                If pom_row.Cells("Pozycje_Dostepne").Value <> 0 Then Dodaj_Pozycje_Faktury_Z_Wiersza(Pozycje, pom_row, _Czy_Mozna_Kasowac_NIE_Zlozone)
             Else
-                Dodaj_Pozycje_Faktury1(Pozycje, pom_row, _Czy_Mozna_Kasowac_NIE_Zlozone)
+                Dodaj_Pozycje_Faktury_Z_Wiersza(Pozycje, pom_row, _Czy_Mozna_Kasowac_NIE_Zlozone)
             End If
         Next
 
@@ -304,7 +304,7 @@ Public Module GenerujDokumenty
 
     End Sub
 
-    Public Sub Dodaj_Pozycje_Faktury1(Pozycje As CDNBase.ICollection, pom_row As DataGridViewRow, _Czy_Mozna_Kasowac_NIE_Zlozone As Boolean)
+    Public Sub Dodaj_Pozycje_Faktury_Z_Wiersza(Pozycje As CDNBase.ICollection, pom_row As DataGridViewRow, _Czy_Mozna_Kasowac_NIE_Zlozone As Boolean)
 
         ' In composite-only mode, rows whose Pozycje_Zlozony is 0 are dropped, so only composite
         ' items are re-added.
@@ -412,13 +412,13 @@ Public Module GenerujDokumenty
 
         ' One row is written in each direction: the invoice type 302 with the note's type 306, and
         ' the reverse. Flag is 0.
-        Dim naglRelWhereParams As String = "302," & Fa_Fs.ID & ",306," & Faktura.ID & ",0"
-        Dim naglRelWhereParams2 As String = "306," & Faktura.ID & ",302," & Fa_Fs.ID & ",0"
+        Dim naglRelWartosci As String = "302," & Fa_Fs.ID & ",306," & Faktura.ID & ",0"
+        Dim naglRelWartosci2 As String = "306," & Faktura.ID & ",302," & Fa_Fs.ID & ",0"
 
         ' The links are inserted directly, outside the session. If an insert fails, the invoice is
         ' already saved without its link.
-        Module_JK_Tabele.Tabela_Insert(" CDN.TraNagRelacje", "TrR_TrNTyp, TrR_TrNId, TrR_FaTyp, TrR_FaId, TrR_Flaga", naglRelWhereParams, "TrR_TrRId", "TrR_TrRId")
-        Module_JK_Tabele.Tabela_Insert(" CDN.TraNagRelacje", "TrR_TrNTyp, TrR_TrNId, TrR_FaTyp, TrR_FaId, TrR_Flaga", naglRelWhereParams2, "TrR_TrRId", "TrR_TrRId")
+        Module_JK_Tabele.Tabela_Insert(" CDN.TraNagRelacje", "TrR_TrNTyp, TrR_TrNId, TrR_FaTyp, TrR_FaId, TrR_Flaga", naglRelWartosci, "TrR_TrRId", "TrR_TrRId")
+        Module_JK_Tabele.Tabela_Insert(" CDN.TraNagRelacje", "TrR_TrNTyp, TrR_TrNId, TrR_FaTyp, TrR_FaId, TrR_Flaga", naglRelWartosci2, "TrR_TrRId", "TrR_TrRId")
 
         Module_Form_Status.Form_Status_Dodaj_Opis("Zapisuję dokumenty FS do bazy.")
 

@@ -68,7 +68,7 @@ End Class
 
 #End Region
 
-#Region "DataGridViewCell"
+#Region "DataGridViewEditingControl"
 
 Friend Class NumericUpDownEditingControl : Inherits NumericUpDown : Implements IDataGridViewEditingControl
 
