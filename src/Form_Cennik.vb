@@ -141,8 +141,6 @@ Public Class Form_Cennik
 
         _Biezaca_Grupa = ""
 
-        Dim _Biezaca_Grupa2 As String = ""
-
         ' Any value above -1 is treated as a product ID, including the Integer default 0, so
         ' callers pass -1 to mean "no current product". The group is the first two characters of
         ' the product code.

@@ -60,7 +60,7 @@ Public Class Form_Zatowarowanie
             If JK_Rejestry.Rejestr_Odczytaj("Typ dokumentu, w którym należy rozbić pozycje złożone na towary proste", False).ToString.Trim.ToUpper = Mid(Dok_Numer, 1, InStr(Dok_Numer, "/")) Then
                 ' Finding a row means the document already carries the split attribute set to TAK.
                 ' Composite lines are then not split a second time.
-                Dim _tablica_atr As DataTable = Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Sql_Tekst((JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>", False)).ToString.ToUpper.ToUpper.Trim) & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")", "", False)
+                Dim _tablica_atr As DataTable = Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Sql_Tekst((JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>", False)).ToString.ToUpper.Trim) & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")", "", False)
                 If _tablica_atr.Rows.Count = 0 Then
                     GenerujDokumenty._Czy_Mozna_Rozbic_Zlozone = True
                 Else
@@ -129,7 +129,7 @@ Public Class Form_Zatowarowanie
         __Atrybut_IndeksZlozonego = JK_Rejestry.Rejestr_Odczytaj("Atrybut_IndeksZlozonego", False)
         ' The interval is held to NumericUpDown1's 10 to 999 seconds. Example: 30 gives a timer
         ' interval of 30000 ms, and a stored 5 gives 10000 ms.
-        __Refresh = Math.Min(999, JK_MAX(10, CInt(JK_Rejestry.Rejestr_Odczytaj("Refresh", False))))
+        __Refresh = Math.Min(NumericUpDown1.Maximum, JK_MAX(NumericUpDown1.Minimum, CInt(JK_Rejestry.Rejestr_Odczytaj("Refresh", False))))
         ' Only the exact text "1" turns on adding the document quantity to availability.
         __Dodawac_Ilosc_Z_Dokumentu = IIf(JK_Rejestry.Rejestr_Odczytaj("Dodawac_Ilosc_Z_Dokumentu", False) = "1", True, False)
         Timer1.Interval = __Refresh * 1000
@@ -148,7 +148,7 @@ Public Class Form_Zatowarowanie
         Wywolaj_Dokument()
 
         If JK_Rejestry.Rejestr_Odczytaj("Typ dokumentu, w którym należy rozbić pozycje złożone na towary proste", False).ToString.Trim.ToUpper = Mid(Dok_Numer, 1, InStr(Dok_Numer, "/")) Then
-            Dim _tablica_atr As DataTable = Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Sql_Tekst((JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>", False)).ToString.ToUpper.ToUpper.Trim) & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")", "", False)
+            Dim _tablica_atr As DataTable = Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Sql_Tekst((JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>", False)).ToString.ToUpper.Trim) & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")", "", False)
             If _tablica_atr.Rows.Count = 0 Then
                 GenerujDokumenty._Czy_Mozna_Rozbic_Zlozone = True
             Else
@@ -370,7 +370,7 @@ Public Class Form_Zatowarowanie
         ' A document of the type converted to FS that already carries the split attribute TAK is
         ' shown read-only. The whole layout panel is disabled.
         If JK_Rejestry.Rejestr_Odczytaj("Typ dokumentu, który należy przekształcić do FS", False).ToString.Trim.ToUpper = Mid(Dok_Numer, 1, InStr(Dok_Numer, "/")) Then
-            Dim _tablica_atr As DataTable = Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Sql_Tekst((JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>", False)).ToString.ToUpper.ToUpper.Trim) & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")", "", False)
+            Dim _tablica_atr As DataTable = Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Sql_Tekst((JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>", False)).ToString.ToUpper.Trim) & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")", "", False)
             If _tablica_atr.Rows.Count <> 0 Then
                 TableLayoutPanel1.Enabled = False
             Else
@@ -427,7 +427,6 @@ Public Class Form_Zatowarowanie
                     End If
                 Else
                     If _Akcja = "W_GORE" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
-                        Dim Select_Clone_Row As DataGridViewRow = JK_Panel1.DataGridView.SelectedRows(0).Clone
                         If JK_Panel1.DataGridView.SelectedRows(0).Index > 0 Then
                             Dim indx As Integer = JK_Panel1.DataGridView.SelectedRows(0).Index - 1
                             ' The copy goes in at Index - 1, which pushes the original down one
@@ -443,7 +442,6 @@ Public Class Form_Zatowarowanie
                         End If
                     Else
                         If _Akcja = "W_DOL" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
-                            Dim Select_Clone_Row As DataGridViewRow = JK_Panel1.DataGridView.SelectedRows(0).Clone
                             If JK_Panel1.DataGridView.SelectedRows(0).Index < JK_Panel1.DataGridView.RowCount - 1 Then
                                 Dim indx As Integer = JK_Panel1.DataGridView.SelectedRows(0).Index + 1
                                 ' Inserting the copy at Index + 2 puts it just below the next row

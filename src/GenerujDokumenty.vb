@@ -256,7 +256,7 @@ Public Module GenerujDokumenty
         If JK_Rejestry.Rejestr_Odczytaj("Typ dokumentu, w którym należy skasować towary proste i pozostawić złożone").ToString.Trim.ToUpper = Mid(Dok_Numer, 1, InStr(Dok_Numer, "/")) Then
             ' Composite-only mode applies only when this document already has the split attribute
             ' with value TAK, compared case-insensitively.
-            Dim _Zapytanie_SQL As DataTable = Module_JK_Tabele.Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Replace(JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>").ToString.ToUpper.ToUpper.Trim, "'", "''") & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")")
+            Dim _Zapytanie_SQL As DataTable = Module_JK_Tabele.Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Replace(JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>").ToString.ToUpper.Trim, "'", "''") & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")")
             If _Zapytanie_SQL.Rows.Count <> 0 Then
                 _Czy_Mozna_Kasowac_NIE_Zlozone = True
             Else
@@ -469,7 +469,7 @@ Public Module GenerujDokumenty
                     ' invoice is generated from it instead, and that path saves the session on its
                     ' own.
                     If JK_Rejestry.Rejestr_Odczytaj("Typ dokumentu, który należy przekształcić do FS").ToString.Trim.ToUpper = Mid(Dok_Numer, 1, InStr(Dok_Numer, "/")) Then
-                        Dim _Zapytanie_SQL_3 As DataTable = Module_JK_Tabele.Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Replace(JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>").ToString.ToUpper.ToUpper.Trim, "'", "''") & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")")
+                        Dim _Zapytanie_SQL_3 As DataTable = Module_JK_Tabele.Tabela_Select("UPPER(DAt_WartoscTxt) AS DAt_WartoscTxt", "CDN.DokAtrybuty", "(DAt_Kod = '" & Replace(JK_Rejestry.Rejestr_Odczytaj("Atrybut (dokumentu) określający czy dokument został 'rozbity' nakładką <Kod atrybutu>").ToString.ToUpper.Trim, "'", "''") & "') AND (UPPER(DAt_WartoscTxt) = N'TAK') AND (DAt_TrNId = " & Dok_Numer_ID & ")")
                         If _Zapytanie_SQL_3.Rows.Count <> 0 Then
 
                             Generuj_FS_do_WZ()
