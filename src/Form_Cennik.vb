@@ -40,7 +40,7 @@ Public Class Form_Cennik
 
             If _Kolumna <> "" Then
 
-                If Me.JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
+                If Me.JK_Panel1.DataGridView.SelectedRows.Count > 0 AndAlso Form_Zatowarowanie.JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
 
                     Dim _Index_Wiersza As Integer = Form_Zatowarowanie.JK_Panel1.DataGridView.SelectedRows(0).Index
                     Dim _Nowy_Wiersz = CloneDataGridViewRowWithValues(Form_Zatowarowanie.JK_Panel1.DataGridView.SelectedRows(0), Form_Zatowarowanie.JK_Panel1.DataGridView)

@@ -413,7 +413,7 @@ Public Class Form_Zatowarowanie
             ' availability.
             Timer1_Tick(sender, e)
         Else
-            If _Akcja = "LUPA" Then
+            If _Akcja = "LUPA" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then
                 Form_Ilosc_Pozycji.ShowDialog(Me)
             Else
                 If _Akcja = "KOSZ" AndAlso JK_Panel1.DataGridView.SelectedRows.Count > 0 Then

@@ -178,6 +178,18 @@ Public Class Dodawanie_Tests
                Assert.Equal({"FA-002", "0", "SC_GLOWNY", "KRAKOW", "FA-001"}, {"Pozycje_Indeks", "Pozycje_Ilosc", "Pozycje_Magazyn", "Pozycje_Zamiennik_Magazyn", "Pozycje_Zamiennik_Za"}.Select(Function(k) CStr(_Nowa.Cells(k).Value)))
                ' The price list's add is followed by the stock refresh, from the line's own warehouse.
                Assert.Equal("3", _Nowa.Cells("Pozycje_Dostepne").Value)
+               ' No line selected in the main grid: OK asks for one and adds nothing.
+               Pozycje.ClearSelection()
+               Dim _Komunikat As Func(Of String) = Nothing
+               Odpowiedz(Of Form_Cennik)(Sub(c)
+                                             Kliknij(c.JK_Panel1.DataGridView, Wybierz(c.JK_Panel1.DataGridView, "Pozycje_Indeks", "FA-002").Index, "KRAKOW")
+                                             _Komunikat = Odpowiedz_Komunikat(1)
+                                             c.Button_Zamknij.PerformClick()
+                                             c.Button_Anuluj.PerformClick()
+                                         End Sub, Function(c) c.JK_Panel1.DataGridView.Rows.Count > 0)
+               Okno.JK_Panel1.JK_Panel_Button1.PerformClick()
+               Assert.Contains("Najpierw zaznacz wybrany indeks.", _Komunikat())
+               Assert.Equal(4, Pozycje.Rows.Count)
                ' A code gone from the products table meanwhile: placeholders and the substituted line's item ID.
                Odpowiedz(Of Form_Cennik)(Sub(c)
                                              Kliknij(c.JK_Panel1.DataGridView, Wybierz(c.JK_Panel1.DataGridView, "Pozycje_Indeks", "FA-002").Index, "KRAKOW")

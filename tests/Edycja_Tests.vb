@@ -28,8 +28,8 @@ Public Class Edycja_Tests
     Public Sub Usuniecie_po_potwierdzeniu()
         UI(Sub()
                Otworz("FS", "FS/1/2026")
-               ' Right after loading no line is selected: delete, the moves and completing do nothing.
-               For Each _Przycisk In {Okno.JK_Panel1.JK_Panel_Button3, Okno.JK_Panel1.JK_Panel_Button4, Okno.JK_Panel1.JK_Panel_Button5, Okno.JK_Panel1.JK_Panel_Button6}
+               ' Right after loading no line is selected: editing, delete, the moves and completing do nothing.
+               For Each _Przycisk In {Okno.JK_Panel1.JK_Panel_Button2, Okno.JK_Panel1.JK_Panel_Button3, Okno.JK_Panel1.JK_Panel_Button4, Okno.JK_Panel1.JK_Panel_Button5, Okno.JK_Panel1.JK_Panel_Button6}
                    _Przycisk.PerformClick()
                Next
                Assert.Equal({"FA-001", "WA-001", "ZE-001"}, Kolumna(Pozycje, "Pozycje_Indeks"))
